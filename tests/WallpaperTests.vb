@@ -118,6 +118,23 @@ Public Class WallpaperTests
     End Sub
 
     <Fact>
+    Public Sub ApplyInTheMainWindowSavesTheWallpaperAndSetsItOnTheDesktop()
+        KeepRegistry(Sub()
+                         Dim desktop = Path.Combine(Dir, "desktop.txt")
+                         Environment.SetEnvironmentVariable("DESKTOP_WALLPAPER", desktop)
+                         Dim main = Global.MyGDI.My.MyProject.Forms.Form1
+                         main.Show()
+                         main.TextBox2.Text = MakePicture("cat.png", 100, 60)
+                         main.TextBox4.Text = Dir
+                         main.Button6.PerformClick()
+                         Assert.Equal(Path.Combine(Dir, "cat.bmp"), File.ReadAllText(desktop).TrimEnd())
+                         Assert.True(File.Exists(Path.Combine(Dir, "cat.bmp")))
+                         Application.OpenForms.OfType(Of FullScreen).Single().Close()
+                         main.Close()
+                     End Sub)
+    End Sub
+
+    <Fact>
     Public Sub ClickOnFullScreenPictureClosesIt()
         Dim fs As New FullScreen
         fs.Show()
