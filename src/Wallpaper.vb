@@ -160,8 +160,11 @@ Public Class Wallpaper
         NewGraphics.DrawImage(CType(MyFileBimapEx, Image), NewGraphicsStart, NewGraphicsTop, MyFileBimapEx.Width, MyFileBimapEx.Height)
         If MyTextEx.Length > 0 Then
             ' The text is drawn after the picture, so it appears on top.
-            NewGraphics.DrawString(MyTextEx, MyFontStyleEx, New SolidBrush(MyFontColorEx), MyTextLocEx.X, MyTextLocEx.Y)
+            Using TextBrush As New SolidBrush(MyFontColorEx)
+                NewGraphics.DrawString(MyTextEx, MyFontStyleEx, TextBrush, MyTextLocEx.X, MyTextLocEx.Y)
+            End Using
         End If
+        NewGraphics.Dispose()
         ' For example, C:\pics\cat.jpg becomes cat.bmp in TempDirEx.
         Dim FileName As String = System.IO.Path.GetFileNameWithoutExtension(MyFileNameEx)
         MyNewPath = My.Computer.FileSystem.CombinePath(TempDirEx, FileName & ".bmp")
@@ -196,6 +199,7 @@ Public Class Wallpaper
                 TempDirEx = MyRegKey.GetValue(ValueNameEx).ToString
             End If
         End If
+        MyRegKey.Close()
     End Sub
 #End Region
 End Class
