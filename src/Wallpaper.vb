@@ -169,7 +169,7 @@ Public Class Wallpaper
         Dim FileName As String = System.IO.Path.GetFileNameWithoutExtension(MyFileNameEx)
         MyNewPath = My.Computer.FileSystem.CombinePath(TempDirEx, FileName & ".bmp")
         If System.IO.File.Exists(MyNewPath) = True Then
-            Dim Msg As Microsoft.VisualBasic.MsgBoxResult = MsgBox("Do you want to replace the existing file", CType(MsgBoxStyle.YesNo Or MsgBoxStyle.Question Or MsgBoxStyle.Critical, MsgBoxStyle), "Notification")
+            Dim Msg As Microsoft.VisualBasic.MsgBoxResult = MsgBox("Do you want to replace the existing file", CType(MsgBoxStyle.YesNo Or MsgBoxStyle.Question, MsgBoxStyle), "Notification")
             If Msg = Microsoft.VisualBasic.MsgBoxResult.No Then
                 FileName = InputBox("filename", "Enter a valid filename !", , CInt(MyScreenWidth / 2), CInt(MyScreenHeight / 2))
                 MyNewPath = My.Computer.FileSystem.CombinePath(TempDirEx, FileName & ".bmp")
