@@ -57,8 +57,9 @@ Public Class Form1
         wp.MyTextLoc = New Point(CInt(NumericUpDown1.Value), CInt(NumericUpDown2.Value))
         wp.MyTempDir = TextBox4.Text
         wp.WallpaperChanger()
+        ' After WallpaperChanger, MyFileBimap is the file's path, or "" when the new name was cancelled.
+        If wp.MyFileBimap = "" Then Exit Sub
         wp.SavePicture()
-        ' After WallpaperChanger, MyFileBimap is the saved file's path.
         wp.SetWallpaper(wp.MyFileBimap)
         Dim View As New FullScreen
         View.PictureBox1.Image = wp.MyBgPic

@@ -172,10 +172,12 @@ Public Class Wallpaper
             Dim Msg As Microsoft.VisualBasic.MsgBoxResult = MsgBox("Do you want to replace the existing file", CType(MsgBoxStyle.YesNo Or MsgBoxStyle.Question, MsgBoxStyle), "Notification")
             If Msg = Microsoft.VisualBasic.MsgBoxResult.No Then
                 FileName = InputBox("filename", "Enter a valid filename !", , CInt(MyScreenWidth / 2), CInt(MyScreenHeight / 2))
-                MyNewPath = My.Computer.FileSystem.CombinePath(TempDirEx, FileName & ".bmp")
+                ' Cancel or an empty name leaves no output path, so nothing is saved.
+                MyNewPath = If(FileName = "", "", My.Computer.FileSystem.CombinePath(TempDirEx, FileName & ".bmp"))
             End If
         End If
-        ' From here the getter returns the output path, so this must run before SavePicture.
+        ' From here the getter returns the output path ("" after a cancel), so this must run before
+        ' SavePicture.
         MyFileNameEx = MyNewPath
     End Sub
     Friend Sub SavePicture()
