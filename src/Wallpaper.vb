@@ -80,7 +80,7 @@ Public Class Wallpaper
             If Value Is Nothing Then
                 MyBgPicEx = Nothing
             ElseIf Value.Width > MyScreenWidth OrElse Value.Height > MyScreenHeight Then
-                MyBgPicEx = New Bitmap(CType(Value, Image), MyScreenWidth, MyScreenHeight)
+                MyBgPicEx = New Bitmap(Value, MyScreenWidth, MyScreenHeight)
             Else
                 MyBgPicEx = Value
             End If
@@ -130,21 +130,21 @@ Public Class Wallpaper
         ' With no background set, a black screen-sized canvas is used.
         If MyBgPicEx Is Nothing Then
             MyBgPicEx = New Bitmap(MyScreenWidth, MyScreenHeight)
-            NewGraphics = Graphics.FromImage(CType(MyBgPicEx, Image))
+            NewGraphics = Graphics.FromImage(MyBgPicEx)
             NewGraphics.FillRectangle(Brushes.Black, 0, 0, MyScreenWidth, MyScreenHeight)
 
         Else
             ' Every background is stretched to screen size here, including smaller ones that the
             ' setter kept.
-            MyBgPicEx = New Bitmap(CType(MyBgPicEx, Image), MyScreenWidth, MyScreenHeight)
-            NewGraphics = Graphics.FromImage(CType(MyBgPicEx, Image))
+            MyBgPicEx = New Bitmap(MyBgPicEx, MyScreenWidth, MyScreenHeight)
+            NewGraphics = Graphics.FromImage(MyBgPicEx)
         End If
 
         ' A picture wider than the screen is squeezed to screen width only and placed at the left
         ' edge.
         If MyFileBimapEx.Width > MyScreenWidth Then
             NewGraphicsStart = 0
-            MyFileBimapEx = New Bitmap(CType(MyFileBimapEx, Image), MyScreenWidth, MyFileBimapEx.Height)
+            MyFileBimapEx = New Bitmap(MyFileBimapEx, MyScreenWidth, MyFileBimapEx.Height)
         Else
             ' CInt rounds halves to even. For example, (1920 - 1001) / 2 = 459.5 gives 460.
             NewGraphicsStart = CInt((MyScreenWidth - MyFileBimapEx.Width) / 2)
@@ -153,11 +153,11 @@ Public Class Wallpaper
         ' This uses the width as it stands after any squeeze above.
         If MyFileBimapEx.Height > MyScreenHeight Then
             NewGraphicsTop = 0
-            MyFileBimapEx = New Bitmap(CType(MyFileBimapEx, Image), MyFileBimapEx.Width, MyScreenHeight)
+            MyFileBimapEx = New Bitmap(MyFileBimapEx, MyFileBimapEx.Width, MyScreenHeight)
         Else
             NewGraphicsTop = CInt((MyScreenHeight - MyFileBimapEx.Height) / 2)
         End If
-        NewGraphics.DrawImage(CType(MyFileBimapEx, Image), NewGraphicsStart, NewGraphicsTop, MyFileBimapEx.Width, MyFileBimapEx.Height)
+        NewGraphics.DrawImage(MyFileBimapEx, NewGraphicsStart, NewGraphicsTop, MyFileBimapEx.Width, MyFileBimapEx.Height)
         If MyTextEx.Length > 0 Then
             ' The text is drawn after the picture, so it appears on top.
             Using TextBrush As New SolidBrush(MyFontColorEx)
@@ -169,7 +169,7 @@ Public Class Wallpaper
         Dim FileName As String = System.IO.Path.GetFileNameWithoutExtension(MyFileNameEx)
         MyNewPath = My.Computer.FileSystem.CombinePath(TempDirEx, FileName & ".bmp")
         If System.IO.File.Exists(MyNewPath) = True Then
-            Dim Msg As Microsoft.VisualBasic.MsgBoxResult = MsgBox("Do you want to replace the existing file", CType(MsgBoxStyle.YesNo Or MsgBoxStyle.Question, MsgBoxStyle), "Notification")
+            Dim Msg As Microsoft.VisualBasic.MsgBoxResult = MsgBox("Do you want to replace the existing file", MsgBoxStyle.YesNo Or MsgBoxStyle.Question, "Notification")
             If Msg = Microsoft.VisualBasic.MsgBoxResult.No Then
                 FileName = InputBox("filename", "Enter a valid filename !", , CInt(MyScreenWidth / 2), CInt(MyScreenHeight / 2))
                 ' Cancel or an empty name leaves no output path, so nothing is saved.
@@ -193,10 +193,10 @@ Public Class Wallpaper
             ' A missing key is always created and given the current folder, even when Write is
             ' False.
             MyRegKey = MyParentKey.CreateSubKey(RegKeyEx)
-            MyRegKey.SetValue(ValueNameEx, CObj(TempDirEx))
+            MyRegKey.SetValue(ValueNameEx, TempDirEx)
         Else
             If Write Then
-                MyRegKey.SetValue(ValueNameEx, CObj(TempDirEx))
+                MyRegKey.SetValue(ValueNameEx, TempDirEx)
             Else
                 TempDirEx = MyRegKey.GetValue(ValueNameEx).ToString
             End If
