@@ -169,8 +169,7 @@ Public Class Wallpaper
         Dim FileName As String = System.IO.Path.GetFileNameWithoutExtension(MyFileNameEx)
         MyNewPath = My.Computer.FileSystem.CombinePath(TempDirEx, FileName & ".bmp")
         If System.IO.File.Exists(MyNewPath) = True Then
-            Dim Msg As Microsoft.VisualBasic.MsgBoxResult = MsgBox("Do you want to replace the existing file", MsgBoxStyle.YesNo Or MsgBoxStyle.Question, "Notification")
-            If Msg = Microsoft.VisualBasic.MsgBoxResult.No Then
+            If MsgBox("Do you want to replace the existing file", MsgBoxStyle.YesNo Or MsgBoxStyle.Question, "Notification") = MsgBoxResult.No Then
                 FileName = InputBox("filename", "Enter a valid filename !", , CInt(MyScreenWidth / 2), CInt(MyScreenHeight / 2))
                 ' Cancel or an empty name leaves no output path, so nothing is saved.
                 MyNewPath = If(FileName = "", "", My.Computer.FileSystem.CombinePath(TempDirEx, FileName & ".bmp"))
