@@ -49,7 +49,7 @@ Public Class Form1
     End Sub
 
     Private Sub Button6_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles Button6.Click
-        wp.MyFileBimap = TextBox2.Text
+        wp.MyFileBitmap = TextBox2.Text
         wp.MyBgPic = If(TextBox3.Text = "", Nothing, New Bitmap(TextBox3.Text))
         wp.MyText = TextBox1.Text
         wp.MyFontStyle = FontDialog1.Font
@@ -57,10 +57,10 @@ Public Class Form1
         wp.MyTextLoc = New Point(CInt(NumericUpDown1.Value), CInt(NumericUpDown2.Value))
         wp.MyTempDir = TextBox4.Text
         wp.WallpaperChanger()
-        ' After WallpaperChanger, MyFileBimap is the file's path, or "" when the new name was cancelled.
-        If wp.MyFileBimap = "" Then Exit Sub
+        ' After WallpaperChanger, MyFileBitmap is the file's path, or "" when the new name was cancelled.
+        If wp.MyFileBitmap = "" Then Exit Sub
         wp.SavePicture()
-        wp.SetWallpaper(wp.MyFileBimap)
+        wp.SetWallpaper(wp.MyFileBitmap)
         Dim View As New FullScreen
         View.PictureBox1.Image = wp.MyBgPic
         View.ClientSize = New Size(wp.ScreenResolutionW, wp.ScreenResolutionH)

@@ -14,7 +14,7 @@ Public Class Wallpaper
     Private MyRegKey As Microsoft.Win32.RegistryKey
     Private RegKeyEx As String = "Software\ELMETIX\WallpaperProj"
     Private ValueNameEx As String = "Directory"
-    Private MyFileBimapEx As Bitmap
+    Private MyFileBitmapEx As Bitmap
     Private MyBgPicEx As Bitmap
     Private MyFileNameEx As String
     Private MyNewPath As String
@@ -43,7 +43,7 @@ Public Class Wallpaper
             MyTextLocEx = Value
         End Set
     End Property
-    Friend Property MyFileBimap() As String
+    Friend Property MyFileBitmap() As String
         Get
             Return MyFileNameEx
         End Get
@@ -51,10 +51,10 @@ Public Class Wallpaper
             ' Nothing or empty clears both the loaded picture and the name. The name later sets
             ' the output file's base name.
             If Value Is Nothing OrElse Value = "" Then
-                MyFileBimapEx = Nothing
+                MyFileBitmapEx = Nothing
                 MyFileNameEx = ""
             Else
-                MyFileBimapEx = New Bitmap(Value)
+                MyFileBitmapEx = New Bitmap(Value)
                 MyFileNameEx = Value
             End If
         End Set
@@ -142,22 +142,22 @@ Public Class Wallpaper
 
         ' A picture wider than the screen is squeezed to screen width only and placed at the left
         ' edge.
-        If MyFileBimapEx.Width > MyScreenWidth Then
+        If MyFileBitmapEx.Width > MyScreenWidth Then
             NewGraphicsStart = 0
-            MyFileBimapEx = New Bitmap(MyFileBimapEx, MyScreenWidth, MyFileBimapEx.Height)
+            MyFileBitmapEx = New Bitmap(MyFileBitmapEx, MyScreenWidth, MyFileBitmapEx.Height)
         Else
             ' CInt rounds halves to even. For example, (1920 - 1001) / 2 = 459.5 gives 460.
-            NewGraphicsStart = CInt((MyScreenWidth - MyFileBimapEx.Width) / 2)
+            NewGraphicsStart = CInt((MyScreenWidth - MyFileBitmapEx.Width) / 2)
         End If
 
         ' This uses the width as it stands after any squeeze above.
-        If MyFileBimapEx.Height > MyScreenHeight Then
+        If MyFileBitmapEx.Height > MyScreenHeight Then
             NewGraphicsTop = 0
-            MyFileBimapEx = New Bitmap(MyFileBimapEx, MyFileBimapEx.Width, MyScreenHeight)
+            MyFileBitmapEx = New Bitmap(MyFileBitmapEx, MyFileBitmapEx.Width, MyScreenHeight)
         Else
-            NewGraphicsTop = CInt((MyScreenHeight - MyFileBimapEx.Height) / 2)
+            NewGraphicsTop = CInt((MyScreenHeight - MyFileBitmapEx.Height) / 2)
         End If
-        NewGraphics.DrawImage(MyFileBimapEx, NewGraphicsStart, NewGraphicsTop, MyFileBimapEx.Width, MyFileBimapEx.Height)
+        NewGraphics.DrawImage(MyFileBitmapEx, NewGraphicsStart, NewGraphicsTop, MyFileBitmapEx.Width, MyFileBitmapEx.Height)
         If MyTextEx.Length > 0 Then
             ' The text is drawn after the picture, so it appears on top.
             Using TextBrush As New SolidBrush(MyFontColorEx)

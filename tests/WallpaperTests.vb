@@ -37,7 +37,7 @@ Public Class WallpaperTests
     End Function
 
     Private Function Compose(picture As String, Optional background As Bitmap = Nothing, Optional text As String = "") As Wallpaper
-        Dim wp As New Wallpaper With {.MyFileBimap = picture, .MyBgPic = background, .MyText = text, .MyTempDir = Dir,
+        Dim wp As New Wallpaper With {.MyFileBitmap = picture, .MyBgPic = background, .MyText = text, .MyTempDir = Dir,
                                       .MyFontColor = Color.Lime, .MyTextLoc = New Point(5, 5)}
         wp.WallpaperChanger()
         Return wp
@@ -82,7 +82,7 @@ Public Class WallpaperTests
     <Fact>
     Public Sub SaveWritesScreenSizedBmpNamedAfterThePicture()
         Dim wp = Compose(MakePicture("cat.png", 100, 60))
-        Assert.Equal(Path.Combine(Dir, "cat.bmp"), wp.MyFileBimap)
+        Assert.Equal(Path.Combine(Dir, "cat.bmp"), wp.MyFileBitmap)
         wp.SavePicture()
         Using saved As New Bitmap(Path.Combine(Dir, "cat.bmp"))
             Assert.Equal(Imaging.ImageFormat.Bmp.Guid, saved.RawFormat.Guid)
